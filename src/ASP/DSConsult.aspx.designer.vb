@@ -6,6 +6,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class dischargesummary_dsconsult_aspx
         Inherits Global.DischargeSummary_DSConsult
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
@@ -132,11 +133,11 @@ Namespace ASP
             parameterContainer.Controls(5).RenderControl(__w)
             parameterContainer.Controls(6).RenderControl(__w)
             parameterContainer.Controls(7).RenderControl(__w)
-            Me.WriteUTF8ResourceString(__w, 0, 6731, True)
+            Me.WriteUTF8ResourceString(__w, 0, 143, True)
             __w.Write(HttpUtility.JavaScriptStringEncode(Request("pt_no")))
-            Me.WriteUTF8ResourceString(__w, 6731, 1374, True)
+            Me.WriteUTF8ResourceString(__w, 143, 26, True)
             __w.Write(HttpUtility.JavaScriptStringEncode(Request("Docode")))
-            Me.WriteUTF8ResourceString(__w, 8105, 11638, True)
+            Me.WriteUTF8ResourceString(__w, 169, 989, True)
         End Sub
 
         <DebuggerNonUserCode()>
@@ -455,7 +456,7 @@ Namespace ASP
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                         "))
             Dim photo As HtmlImage = Me.__BuildControlimgPhoto()
             parser.AddParsedSubObject(photo)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(19743, 518, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1158, 6, True))
             Dim patientId As HtmlGenericControl = Me.__BuildControllblPatientId()
             parser.AddParsedSubObject(patientId)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                         <!-- Name <br>-->" & vbCrLf & "                         "))
@@ -581,16 +582,16 @@ Namespace ASP
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
             Dim scriptManager As ScriptManager = Me.__BuildControlScriptManager1()
             parser.AddParsedSubObject(scriptManager)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(20261, 402, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1164, 240, True))
             Dim menu As HtmlGenericControl = Me.__BuildControlmenuContainer()
             parser.AddParsedSubObject(menu)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(20663, 701, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1404, 160, True))
             Dim dsUserButton As HtmlInputButton = Me.__BuildControlbtnDSUser()
             parser.AddParsedSubObject(dsUserButton)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "             </div>" & vbCrLf & "         </div>" & vbCrLf & "         <div id='divColumnRight'>" & vbCrLf & "             <div id=""divAdmitInfo"" title=""Admit Date"">" & vbCrLf & "                 "))
             Dim visitDate As HtmlGenericControl = Me.__BuildControllblVisitDate()
             parser.AddParsedSubObject(visitDate)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(21364, 812, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1564, 212, True))
             Dim progress As UpdateProgress = Me.__BuildControlupdateProgress1()
             parser.AddParsedSubObject(progress)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "             <div id=""DivPatientInfo"" style=""margin-top: 32px;"">" & vbCrLf & "                 "))

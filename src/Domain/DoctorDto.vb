@@ -1,0 +1,6 @@
+Namespace Cylaza.Mediware.CAS.Domain
+    Public Class DoctorDto
+        Public Property DocName As String
+        Public Property DocQualification As String
+    End Class
+End Namespace
