@@ -26,6 +26,7 @@ pid $RUN/nginx.pid;
 error_log $RUN/error.log;
 events {}
 http {
+  include /etc/nginx/mime.types;
   access_log off;
   client_body_temp_path $RUN;
   fastcgi_temp_path $RUN;
@@ -33,6 +34,7 @@ http {
   server {
     listen 127.0.0.1:$WEB_PORT;
     root $ROOT/src;
+    location ~* ^/img/(.*)\$ { alias $ROOT/src/Img/\$1; }
     location / {
       fastcgi_pass 127.0.0.1:$FCGI_PORT;
       include /etc/nginx/fastcgi_params;
