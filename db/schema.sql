@@ -18,7 +18,7 @@ CREATE TABLE patient (
     pt_no text PRIMARY KEY, ptc_ptname text NOT NULL, ptc_sex char(1), ptn_yearage int NOT NULL DEFAULT 0,
     ptn_monthage int NOT NULL DEFAULT 0, ptn_dayage int NOT NULL DEFAULT 0, ptc_mobile text, ptc_insurancecompany text,
     ptc_loadd1 text, ptc_loadd2 text, ptc_loadd3 text, ptc_loadd4 text, ptc_lopin text,
-    ptalertremarks text, occupation text, patientphoto text);
+    ptalertremarks text, occupation text, patientphoto text, ptd_dob date);
 CREATE TABLE ipadmission (ipno text PRIMARY KEY, pt_no text NOT NULL REFERENCES patient, bedno text, admitdate date);
 CREATE TABLE ipinsurancescheme (ipno text PRIMARY KEY REFERENCES ipadmission, insurslno int, sccode text, schemedesc text);
 

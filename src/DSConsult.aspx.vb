@@ -173,13 +173,16 @@ Public Class DischargeSummary_DSConsult
 
                 lblPatientName.InnerText = StrConv(CStr(dt.Rows(0).Item("PTC_PTNAME")), VbStrConv.ProperCase)
                 lblname.InnerText = StrConv(CStr(dt.Rows(0).Item("PTC_PTNAME")), VbStrConv.ProperCase)
+                If Not IsDBNull(dt.Rows(0).Item("PTD_DOB")) Then PtDob = objFun.GetDateString(dt.Rows(0).Item("PTD_DOB"), "dd/MM/yyyy")
 
                 Criteria.Clear()
                 Criteria.Add("DoCode", "=", Request("DoCode"), "")
                 doctor = objdoctor.Retrieve(Criteria).ElementAtOrDefault(0)
-                doctorname = "Dr. " + doctor.DocName
-                If doctor.DocQualification <> "" Then
-                    doctorname = doctorname + ", " + doctor.DocQualification
+                If doctor IsNot Nothing Then
+                    doctorname = "Dr. " + doctor.DocName
+                    If doctor.DocQualification <> "" Then
+                        doctorname = doctorname + ", " + doctor.DocQualification
+                    End If
                 End If
                 LblDocName.InnerText = doctorname
                 lblPatientDob.InnerText = PtDob
@@ -340,7 +343,7 @@ Public Class DischargeSummary_DSConsult
                     SbTemp.Append("<tr>")
                     SbTemp.Append("<td style='padding-right:8px;vertical-align:top;border-bottom:1px solid rgb(230, 230, 230);color:gray;width:12%''>" & AlgyCount & ".")
                     SbTemp.Append("</td><td style='vertical-align:top;border-bottom:1px solid rgb(230, 230, 230)'>")
-                    SbTemp.Append(StrConv(DR("GenericName") & IIf(IsDBNull(DR("MedicineItem")), "", " (" & DR("MedicineItem") & ") "), VbStrConv.ProperCase))
+                    SbTemp.Append(Server.HtmlEncode(StrConv(DR("GenericName") & IIf(IsDBNull(DR("MedicineItem")), "", " (" & DR("MedicineItem") & ") "), VbStrConv.ProperCase)))
                     SbTemp.Append("</td></tr>")
                 Next
 
@@ -351,7 +354,7 @@ Public Class DischargeSummary_DSConsult
                     SbTemp.Append("<tr>")
                     SbTemp.Append("<td style='padding-right:8px;vertical-align:top;border-bottom:1px solid rgb(230, 230, 230);color:gray'>" & AlgyCount & ".")
                     SbTemp.Append("</td><td style='vertical-align:top;border-bottom:1px solid rgb(230, 230, 230)'>")
-                    SbTemp.Append(StrConv(DR("ALGYTYPE") & " (" & DR("OTHERALLERGY") & ") ", VbStrConv.ProperCase))
+                    SbTemp.Append(Server.HtmlEncode(StrConv(DR("ALGYTYPE") & " (" & DR("OTHERALLERGY") & ") ", VbStrConv.ProperCase)))
                     SbTemp.Append("</td></tr>")
                 Next
                 If dtDA IsNot Nothing AndAlso dtDA.Rows.Count > 0 Then
@@ -361,7 +364,7 @@ Public Class DischargeSummary_DSConsult
                     If dtDA.Rows(0)("OTHERALLERGY").ToString().ToUpper() = "NKA" Then
                         SbTemp.Append("No Known Allergies")
                     Else
-                        SbTemp.Append(dtDA.Rows(0)("OTHERALLERGY"))
+                        SbTemp.Append(Server.HtmlEncode(dtDA.Rows(0)("OTHERALLERGY").ToString()))
                     End If
                     SbTemp.Append("</td></tr>")
                 End If

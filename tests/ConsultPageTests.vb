@@ -33,6 +33,8 @@ Public Class ConsultPageTests
         Assert.Equal("P1001", Element(Html, "lblPatientId"))
         Assert.Equal("Ramesh Kumar", Element(Html, "lblname"))
         Assert.Equal("Male/ 45Y 3M", Element(Html, "lblPatientAge"))
+        Assert.Equal("10/09/1981", Element(Html, "lblPatientDob"))
+        Assert.Equal("10/09/1981", Element(Html, "lbldob"))
         Assert.Equal("Teacher", Element(Html, "lblPatientOccupation"))
         Assert.Equal("Contacts : 9876543210", Element(Html, "lblPatientContact"))
         Assert.Equal("STAR HEALTH", Element(Html, "lblpatientInsurance"))
@@ -97,12 +99,12 @@ Public Class ConsultPageTests
         Const Page As String = "/DischargeSummary/DSConsult.aspx?pt_no=P1003&IpNo=IP03&DoCode=D01"
         Dim Html As String = SignIn(Client, Page)
         Try
-            Sql("INSERT INTO patientallergy (pt_no, entrytype, algytype, otherallergy) VALUES ('P1003', 'X', 'DUST', 'HOUSE DUST');" &
+            Sql("INSERT INTO patientallergy (pt_no, entrytype, algytype, otherallergy) VALUES ('P1003', 'X', 'DUST', 'HOUSE DUST & MITES');" &
                 "UPDATE ipadmission SET bedno = 'ICU-9' WHERE ipno = 'IP03'")
             Dim Delta As String = PostBack(Client, Page, Html, "btnRefreshAllergy", AsyncPost:=True)
             Assert.Contains("|updatePanel|UpdPanelAllergy|", Delta)
             Assert.Contains("Allergies ( 1 Nos. )", Delta)
-            Assert.Contains("Dust (House Dust) ", Delta)
+            Assert.Contains("Dust (House Dust &amp; Mites) ", Delta)
             Assert.Equal("Bed No: ICU-9", Element(Delta, "lblBedNumber"))
         Finally
             Sql("DELETE FROM patientallergy WHERE pt_no = 'P1003'; UPDATE ipadmission SET bedno = 'ICU-2' WHERE ipno = 'IP03'")
