@@ -160,7 +160,7 @@ Public Class DischargeSummary_DSConsult
         Dim objdoctor As New DoctorBLL
         Dim doctorname As String = ""
         Dim dtBedInfo As New DataTable
-        Dim objIPBedTranBLL As New IPConsultBLL
+        Dim objIPConsultBLL As New IPConsultBLL
         Try
             objhospset = objSettingsBLL.GetHospitalSettings()
             Dim pt_no As String = CStr(Request("pt_no"))
@@ -189,7 +189,7 @@ Public Class DischargeSummary_DSConsult
                 hdnDocCode.Value = Request("DoCode").Trim()
                 lblVisitDate.InnerText = Request("Admitdate")
 
-                dtBedInfo = objIPBedTranBLL.Get_IPAdmissDetails(Request("IpNo").Trim())
+                dtBedInfo = objIPConsultBLL.Get_IPAdmissDetails(Request("IpNo").Trim())
                 If dtBedInfo IsNot Nothing AndAlso dtBedInfo.Rows.Count > 0 Then
                     lblBedNo.InnerText = "Bed No: " & dtBedInfo.Rows(0)("BEDNO")
                     lblBedNumber.InnerText = "Bed No: " & dtBedInfo.Rows(0)("BEDNO")
