@@ -301,10 +301,10 @@ Public Class DischargeSummary_DSConsult
 
 
     Private Sub FixPanels()
-        Dim obj As New DoctorSettingsDto
-        Dim objdoc As New SettingsBLL
-        obj = objdoc.GetDoctorSettings(CStr(Session("DoCode")))
-        Select Case obj.FixedConsultPanel
+        Dim objDoctorSettings As New DoctorSettingsDto
+        Dim objSettingsBLL As New SettingsBLL
+        objDoctorSettings = objSettingsBLL.GetDoctorSettings(CStr(Session("DoCode")))
+        Select Case objDoctorSettings.FixedConsultPanel
             Case 1
                 RunScript("$('img','#DivDialogTitle').click();", True)
             Case 2
