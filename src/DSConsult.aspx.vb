@@ -59,7 +59,7 @@ Public Class DischargeSummary_DSConsult
         Dim dtMenuData As New DataTable
         Dim objFun As New GenFunction
         Dim MenuContentSb As New System.Text.StringBuilder
-        Dim isError As Boolean = False
+        Dim isLoaded As Boolean = False
         Dim CurrentMenuGroupId As Integer
 
         Dim MenuUrl As String = ""
@@ -130,12 +130,12 @@ Public Class DischargeSummary_DSConsult
                 menuContainer.InnerHtml = "<div style='margin-top:10px;padding-left:10px;font-size:12px;'>There is no menu available for you. You have no rights !</div>"
             End If
 
-            isError = True
+            isLoaded = True
         Catch ex As Exception
             objFun.AddToLogFile("Method : " & MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
-            isError = False
+            isLoaded = False
         End Try
-        Return isError
+        Return isLoaded
     End Function
 
     Protected Sub btnDSUser_ServerClick(sender As Object, e As EventArgs) Handles btnDSUser.ServerClick
@@ -149,7 +149,7 @@ Public Class DischargeSummary_DSConsult
     Private Function LoadPatientInfo() As Boolean
         Dim objPatientBLL As New PatientBLL
         Dim dt As New DataTable
-        Dim IsError As Boolean
+        Dim IsLoaded As Boolean
         Dim objFun As New GenFunction
         Dim PtGender As String
         Dim PtDob As String
@@ -322,7 +322,7 @@ Public Class DischargeSummary_DSConsult
         Dim AlgyCount As Integer
         Dim patientalergylist As String = ""
 
-        Dim isError As Boolean
+        Dim isLoaded As Boolean
         SbTemp = New Text.StringBuilder
         AlgyCount = 0
         Try
@@ -384,9 +384,9 @@ Public Class DischargeSummary_DSConsult
         Catch ex As Exception
             Dim objFun As New GenFunction
             objFun.AddToLogFile("Method : " & MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
-            isError = False
+            isLoaded = False
         End Try
-        Return isError
+        Return isLoaded
     End Function
 
     Private Function PatientInfoAccessedCheck() As Boolean
