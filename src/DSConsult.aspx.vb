@@ -153,6 +153,7 @@ Public Class DischargeSummary_DSConsult
         Dim objFun As New GenFunction
         Dim PtGender As String
         Dim PtDob As String
+        Dim PtAddress As String
         Dim objSettingsBLL As New SettingsBLL
         Dim objhospset As New HospitalSettingsDto
         Dim Criteria As New Criteria
@@ -224,33 +225,33 @@ Public Class DischargeSummary_DSConsult
                 lblPatientContact.InnerText = CStr(IIf(IsDBNull(dt.Rows(0).Item("PTC_MOBILE")), "", "Contacts : " & dt.Rows(0).Item("PTC_MOBILE")))
                 lblpatientInsurance.InnerText = CStr(IIf(IsDBNull(dt.Rows(0).Item("PTC_INSURANCECOMPANY")), "", dt.Rows(0).Item("PTC_INSURANCECOMPANY")))
 
-                PtGender = ""
+                PtAddress = ""
                 If IsDBNull(dt.Rows(0).Item("PTC_LOADD1")) = False Then
-                    PtGender = CStr(dt.Rows(0).Item("PTC_LOADD1") & ", ")
+                    PtAddress = CStr(dt.Rows(0).Item("PTC_LOADD1") & ", ")
                 End If
 
                 If IsDBNull(dt.Rows(0).Item("PTC_LOADD2")) = False Then
-                    PtGender = PtGender & dt.Rows(0).Item("PTC_LOADD2") & ", "
+                    PtAddress = PtAddress & dt.Rows(0).Item("PTC_LOADD2") & ", "
                 End If
 
                 If IsDBNull(dt.Rows(0).Item("PTC_LOADD3")) = False Then
-                    PtGender = PtGender & dt.Rows(0).Item("PTC_LOADD3") & ", "
+                    PtAddress = PtAddress & dt.Rows(0).Item("PTC_LOADD3") & ", "
                 End If
 
                 If IsDBNull(dt.Rows(0).Item("PTC_LOADD4")) = False Then
-                    PtGender = PtGender & dt.Rows(0).Item("PTC_LOADD4") & ", "
+                    PtAddress = PtAddress & dt.Rows(0).Item("PTC_LOADD4") & ", "
                 End If
 
                 If IsDBNull(dt.Rows(0).Item("PTC_LOPIN")) = False Then
-                    PtGender = PtGender & dt.Rows(0).Item("PTC_LOPIN") & ", "
+                    PtAddress = PtAddress & dt.Rows(0).Item("PTC_LOPIN") & ", "
                 End If
 
-                PtGender = PtGender.Trim
-                If PtGender.Length > 0 Then
-                    PtGender = StrConv(PtGender.Substring(0, PtGender.Length - 1), VbStrConv.ProperCase)
+                PtAddress = PtAddress.Trim
+                If PtAddress.Length > 0 Then
+                    PtAddress = StrConv(PtAddress.Substring(0, PtAddress.Length - 1), VbStrConv.ProperCase)
                 End If
 
-                lblPatientAddress.InnerText = PtGender
+                lblPatientAddress.InnerText = PtAddress
 
                 DivRemarks.Style("display") = "none"
 
