@@ -87,10 +87,10 @@ Public Class DischargeSummary_DSConsult
                 If MenuUrl.IndexOf("?") > -1 Then
 
                     If MenuUrl.ToLower.IndexOf("exturl") > 0 Then
-                        MenuUrl = MenuUrl.Replace("@AdmitDate", CStr(Request("AdmitDate")))
-                        MenuUrl = MenuUrl.Replace("@pt_no", CStr(Request("pt_no")))
-                        MenuUrl = MenuUrl.Replace("@DoCode", CStr(Request("DoCode")))
-                        MenuUrl = MenuUrl.Replace("@IpNo", CStr(Request("IpNo")))
+                        MenuUrl = MenuUrl.Replace("@AdmitDate", Request("AdmitDate"))
+                        MenuUrl = MenuUrl.Replace("@pt_no", Request("pt_no"))
+                        MenuUrl = MenuUrl.Replace("@DoCode", Request("DoCode"))
+                        MenuUrl = MenuUrl.Replace("@IpNo", Request("IpNo"))
 
                         MenuUrl = MenuUrl.Replace("@usercode", CStr(Session("UserCode")))
                         MenuUrl = MenuUrl.Replace("@username", CStr(Session("UserName")))
@@ -164,7 +164,7 @@ Public Class DischargeSummary_DSConsult
         Dim objIPConsultBLL As New IPConsultBLL
         Try
             objhospset = objSettingsBLL.GetHospitalSettings()
-            Dim pt_no As String = CStr(Request("pt_no"))
+            Dim pt_no As String = Request("pt_no")
 
             If pt_no.Length > 0 Then
                 dt = objPatientBLL.GetPatientById(pt_no.Trim(), "IP", Request("IpNo"), "", "")
@@ -196,7 +196,7 @@ Public Class DischargeSummary_DSConsult
                     lblBedNumber.InnerText = "Bed No: " & dtBedInfo.Rows(0)("BEDNO")
                 End If
 
-                If CStr(Request("VisitDate")) <> objFun.GetDateString(Date.Today, "dd/MM/yyyy") Then
+                If Request("VisitDate") <> objFun.GetDateString(Date.Today, "dd/MM/yyyy") Then
                     RunScript(" $(document).ready(function () {$('#divVisitInfo').css('background-color', 'rgb(245, 11, 11)');});")
                     RunScript(" $(document).ready(function () {$('#divVisitInfo').attr('title', 'Back Date Visit');});")
                 End If
@@ -327,7 +327,7 @@ Public Class DischargeSummary_DSConsult
         SbTemp = New Text.StringBuilder
         AlgyCount = 0
         Try
-            Dim pt_no As String = CStr(Request("pt_no"))
+            Dim pt_no As String = Request("pt_no")
             If pt_no.Length > 0 Then
                 dt = objAllergy.RetrieveAsDt(pt_no, 50, "D") 'Getting allergy details
                 dtX = objAllergy.RetrieveAsDt(pt_no, 50, "X") 'Getting codeless allergy details
@@ -397,12 +397,12 @@ Public Class DischargeSummary_DSConsult
 
             objPatientBLL.RemoveFlagPatientInfoAccess(CStr(Session("UserCode")), CStr(Session("HoCode")), "")
 
-            dt = objPatientBLL.GetFlagPatientInfoAccess(CStr(Request("pt_no")))
+            dt = objPatientBLL.GetFlagPatientInfoAccess(Request("pt_no"))
             If dt.Rows.Count > 0 Then
                 Return True
 
             End If
-            objPatientBLL.SetFlagPatientInfoAccess(CStr(Session("DoCode")), CStr(Session("UserCode")), CStr(Request("PT_NO")), CStr(Request("IpNo")))
+            objPatientBLL.SetFlagPatientInfoAccess(CStr(Session("DoCode")), CStr(Session("UserCode")), Request("PT_NO"), Request("IpNo"))
             Return False
         Catch ex As Exception
             Dim objFun As New GenFunction
