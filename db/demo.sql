@@ -1,4 +1,4 @@
--- Demo rows: every job of the page can be tried with them (the tests read them too).
+-- Demo rows: every part of the page can be tried with them (the tests read them too).
 INSERT INTO hospitalsettings VALUES ('../Img');
 
 INSERT INTO doctor VALUES ('D01', 'ANITA RAO', 'MBBS, MD'), ('D02', 'VIKRAM SHAH', NULL);
